@@ -1,6 +1,6 @@
 Public Class BorderLine
     Dim LineColor As Color = Color.Black
-    Dim LinePen As Pen = Pens.Black
+    Dim LinePen As Pen = New Pen(LineColor)
     Dim BackUp As Image
     ''' <summary>
     ''' Starts on an offscreen 600x600 bitmap so LineReflesh can draw before SendGraphicsObject,
@@ -13,11 +13,13 @@ Public Class BorderLine
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             LineColor = ColorDialog1.Color
         End If
+        LinePen.Dispose()
         Try
             LinePen = New Pen(LineColor, CSng(Int(TextBox1.Text)))
         Catch ex As Exception
 
             TextBox1.Text = "1"
+            LinePen.Dispose()
             LinePen = New Pen(LineColor, CSng(Int(TextBox1.Text)))
         End Try
         LineReflesh()
@@ -25,6 +27,7 @@ Public Class BorderLine
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
+        LinePen.Dispose()
         Try
             ' Int floors the parsed number, so "2.7" gives a width of 2.
             LinePen = New Pen(LineColor, CSng(Int(TextBox1.Text)))
@@ -32,6 +35,7 @@ Public Class BorderLine
 
             ' Resetting the text raises TextChanged again, which then builds the pen from "1".
             TextBox1.Text = "1"
+            LinePen.Dispose()
             LinePen = New Pen(LineColor, CSng(Int(TextBox1.Text)))
         End Try
         LineReflesh()

@@ -16,6 +16,11 @@ Public Class BorderLineTests
         Return Enumerable.Range(y - 10, 21).Count(Function(i) Pixel(x, i).ToArgb() = Color.Black.ToArgb())
     End Function
 
+    ' The editor's own field of that name, to see that what it replaces is disposed.
+    Private Function Field(ByVal name As String) As Object
+        Return GetType(BorderLine).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(editor)
+    End Function
+
     <Fact>
     Sub WidthRedrawsTheLinesAtIt()
         Open(8)
@@ -23,8 +28,10 @@ Public Class BorderLineTests
         Assert.Equal(5, Thickness(100, 200))
         Assert.Equal(5, Thickness(500, 400))
         Assert.Equal(Color.Black.ToArgb(), Pixel(300, 10).ToArgb())
+        Dim pen As Pen = Field("LinePen")
         editor.TextBox1.Text = "2.7"
         Assert.Equal(2, Thickness(100, 200))
+        Assert.Throws(Of ArgumentException)(Function() pen.Width)
         editor.TextBox1.Text = "a"
         Assert.Equal("1", editor.TextBox1.Text)
         Assert.Equal(1, Thickness(100, 200))
@@ -48,8 +55,10 @@ Public Class BorderLineTests
         Open(8)
         ChooseColour(Color.Blue, "Cancel")
         Assert.Equal(Color.Black.ToArgb(), Pixel(100, 200).ToArgb())
+        Dim pen As Pen = Field("LinePen")
         ChooseColour(Color.Red, "OK")
         Assert.Equal(Color.Red.ToArgb(), Pixel(100, 200).ToArgb())
+        Assert.Throws(Of ArgumentException)(Function() pen.Width)
     End Sub
 
     <Fact>
