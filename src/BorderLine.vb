@@ -2,11 +2,12 @@ Public Class BorderLine
     Dim LineColor As Color = Color.Black
     Dim LinePen As Pen = New Pen(LineColor)
     Dim BackUp As Image
+    Dim OffScreen As New Bitmap(600, 600)
     ''' <summary>
     ''' Starts on an offscreen 600x600 bitmap so LineReflesh can draw before SendGraphicsObject,
     ''' since setting the text box to "1" during initialization already raises TextChanged.
     ''' </summary>
-    Dim g As Graphics = Graphics.FromImage(New Bitmap(600, 600))
+    Dim g As Graphics = Graphics.FromImage(OffScreen)
     Dim p As PictureBox
     Dim type As Integer
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -95,6 +96,8 @@ Public Class BorderLine
         g.FillRectangle(Brushes.White, 0, 0, picbox.Image.Width, picbox.Image.Height)
         g.DrawImage(picbox.Image, 0, 0, picbox.Image.Width, picbox.Image.Height)
         g.Dispose()
+        Me.g.Dispose()
+        OffScreen.Dispose()
         Me.g = Graphics.FromImage(picbox.Image)
         p = picbox
         Me.type = type

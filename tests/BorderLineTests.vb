@@ -84,7 +84,9 @@ Public Class BorderLineTests
 
     <Fact>
     Sub EachTypeDrawsItsOwnLinesAndATypeWithNoCaseNone()
+        Dim offscreen As Graphics = Field("g")
         Open(3)
+        Assert.Throws(Of ArgumentException)(Function() offscreen.DpiX)
         editor.TextBox1.Text = "3"
         Assert.Equal(3, Thickness(100, 450))
         Assert.Equal(Color.Black.ToArgb(), Pixel(200, 500).ToArgb())
